@@ -1,4 +1,4 @@
-Imports cspModCommon
+Imports pelnodexModCommon
 
 Public Class frmEMRCertHospital
 
@@ -149,7 +149,7 @@ Public Class frmEMRCertHospital
             Return False
         End If
 
-        hosR.Jumin2 = Mid(mtxtJumin.Text, 7, 7)
+        hosR.Jumin2 = Mid(mtxtJumin.Text, 8, 7)
         If Not (IsNumeric(hosR.Jumin2)) Or (Len(hosR.Jumin2) <> 7) Then
             modCommon.Msg("주민번호를 확인하세요.!!")
             Return False
@@ -350,6 +350,7 @@ Public Class frmEMRCertHospital
         Dim objReq As New ServiceReference1.CorpAddRequest
         Dim objRss As New ServiceReference1.CorpAddResponse
 
+        objReq.RequestHeader = New ServiceReference1.Hdr
         objReq.RequestHeader.userid = hosR.ID
         objReq.RequestHeader.password = hosR.Password
         objReq.hospitalid = hosR.Yoyangkiho
@@ -396,6 +397,7 @@ Public Class frmEMRCertHospital
         Dim objReq As New ServiceReference1.CorpUpdateRequest
         Dim objRs As New ServiceReference1.CorpUpdateResponse
 
+        objReq.RequestHeader = New ServiceReference1.Hdr
         objReq.RequestHeader.userid = hosR.ID
         objReq.RequestHeader.password = hosR.Password
         objReq.hospitalid = hosR.Yoyangkiho
@@ -440,6 +442,7 @@ Public Class frmEMRCertHospital
         Dim objReq As New ServiceReference1.CorpDeleteRequest
         Dim objRs As New ServiceReference1.CorpDeleteResponse
 
+        objReq.RequestHeader = New ServiceReference1.Hdr
         objReq.RequestHeader.userid = hosR.ID
         objReq.RequestHeader.password = hosR.Password
         objReq.hospitalid = hosR.Yoyangkiho
@@ -471,6 +474,7 @@ Public Class frmEMRCertHospital
         Dim objReq As New ServiceReference1.CorpInqueryRequest
         Dim objRs As New ServiceReference1.CorpInqueryResponse
 
+        objReq.RequestHeader = New ServiceReference1.Hdr
         objReq.RequestHeader.userid = hosR.ID
         objReq.RequestHeader.password = hosR.Password
         objReq.hospitalid = hosR.Yoyangkiho

@@ -24,6 +24,6 @@ Public Class frmEMRCertLogin
             Msg("인증서 암호를 입력하세요.!!", MessageBoxButtons.OK, 1, "")
             Exit Sub
         End If
-
+        Me.Close()
     End Sub
 End Class

@@ -346,10 +346,10 @@ Public Class frmEMRCertManagement
         sQuery = sQuery & vbLf & "			DATE_FORMAT(user_certeymd, '%Y-%m-%d') as certedate, "
         sQuery = sQuery & vbLf & "			user_certstatus, user_certnumber, DATE_FORMAT(user_certdate, '%Y-%m-%d') as user_certdate"
         sQuery = sQuery & vbLf & "  FROM member   "
-        ' Index 2 lists members whose user_jungji is on or before today; any other index lists
-        ' those whose user_jungji is after today. Dates compare as yyyyMMdd text.
+        ' Sheet 1 (중지) lists members whose user_jungji is on or before today; sheet 0 (현재사용중)
+        ' lists those whose user_jungji is after today. Dates compare as yyyyMMdd text.
         Select Case nSheet
-            Case 2
+            Case 1
                 sQuery = sQuery & vbLf & " WHERE user_jungji <= '" & Ymd & "' "
             Case Else
                 sQuery = sQuery & vbLf & " WHERE user_jungji > '" & Ymd & "' "

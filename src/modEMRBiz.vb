@@ -83,7 +83,7 @@ Module modEMRBiz
         clR.remainDay = 0
     End Sub
 
-    Function hospitalLoad(dbCon As MySqlConnection, Saup As String, hosR As hospitalRecord) As Boolean
+    Function hospitalLoad(dbCon As MySqlConnection, Saup As String, ByRef hosR As hospitalRecord) As Boolean
         Call hosRecordClear(hosR)
 
         ' Hyphens are stripped first so the Left/Mid slices count digits only. Example: postal
@@ -121,7 +121,7 @@ Module modEMRBiz
         hospitalLoad = True
     End Function
 
-    Function recvStatusSeek(recvText As String, recvMessage As String) As String
+    Function recvStatusSeek(recvText As String, ByRef recvMessage As String) As String
         Dim recv_xmlDom As New System.Xml.XmlDocument
 
         ' LoadXml throws XmlException on empty or malformed text; a missing status or reason tag
@@ -184,6 +184,7 @@ Module modEMRBiz
         Dim memberAddReq As New ServiceReference1.MemberAddRequest
         Dim memberAddRes As New ServiceReference1.MemberAddResponse
 
+        memberAddReq.RequestHeader = New ServiceReference1.Hdr
         memberAddReq.RequestHeader.userid = hosR.ID
         memberAddReq.RequestHeader.password = hosR.Password
         memberAddReq.Userdn = certDN
@@ -221,6 +222,7 @@ memberAdd_return:
         Dim memberDeleteReq As New ServiceReference1.MemberDeleteRequest
         Dim memberDeleteRes As New ServiceReference1.MemberDeleteResponse
 
+        memberDeleteReq.RequestHeader = New ServiceReference1.Hdr
         memberDeleteReq.RequestHeader.userid = hosR.ID
         memberDeleteReq.RequestHeader.password = hosR.Password
         memberDeleteReq.Getr = certNumber
@@ -252,6 +254,7 @@ memberDelete_return:
         Dim memberInqueryReq As New ServiceReference1.MemberInqueryRequest
         Dim memberInqueryRes As New ServiceReference1.MemberInqueryResponse
 
+        memberInqueryReq.RequestHeader = New ServiceReference1.Hdr
         memberInqueryReq.RequestHeader.userid = hosR.ID
         memberInqueryReq.RequestHeader.password = hosR.Password
         memberInqueryReq.hospitalid = hosR.Yoyangkiho
@@ -272,7 +275,7 @@ memberDelete_return:
                 memberInquery = False : Call Global.pelnodexModCommon.modCommon.Msg(wMsg, MessageBoxButtons.OK, 1, "") : GoTo memberInquery_return
         End Select
 
-        xmlToType(dbCon, wRecv)
+        xmlToType(dbCon, memberInqueryRes.reason)
 memberInquery_return:
     End Function
 
@@ -301,17 +304,17 @@ memberInquery_return:
         End If
     End Function
 
-    Private Sub certXmlToType(dbCon As MySqlConnection, oNode As System.Xml.IHasXmlNode)
+    Private Sub certXmlToType(dbCon As MySqlConnection, oNode As System.Xml.XmlNode)
         Dim clR As New certListRecord
         Call clRecordClear(clR)
 
         clR.certID = ""
         clR.certSSN = ""
-        clR.certDN = Global.pelnodexModCommon.modCommon.GetStr(oNode.GetNode()("Userdn").Value, 0)
-        clR.certNumber = Global.pelnodexModCommon.modCommon.GetStr(oNode.GetNode()("Getr").Value, 0)
-        clR.certSDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode.GetNode()("ValidFrom").Value, 1, 10), 0), "-", "")
-        clR.certEDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode.GetNode()("ValidTo").Value, 1, 10), 0), "-", "")
-        clR.certDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode.GetNode()("RegDate").Value, 1, 10), 0), "-", "")
+        clR.certDN = Global.pelnodexModCommon.modCommon.GetStr(oNode("Userdn").InnerText, 0)
+        clR.certNumber = Global.pelnodexModCommon.modCommon.GetStr(oNode("Getr").InnerText, 0)
+        clR.certSDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode("ValidFrom").InnerText, 1, 10), 0), "-", "")
+        clR.certEDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode("ValidTo").InnerText, 1, 10), 0), "-", "")
+        clR.certDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode("RegDate").InnerText, 1, 10), 0), "-", "")
         clR.certStatus = "0"
         clR.remainDay = 0
 
@@ -350,7 +353,7 @@ memberInquery_return:
     ''' Shows the certificate login dialog modally; the result is always True, whether or not a
     ''' password was entered.
     ''' </summary>
-    Function certLogin(certPass As String) As Boolean
+    Function certLogin(ByRef certPass As String) As Boolean
         Dim cLogin As New frmEMRCertLogin
         cLogin.certPass = ""
         cLogin.ShowDialog()
@@ -359,7 +362,7 @@ memberInquery_return:
         certLogin = True
     End Function
 
-    Public Function certLoginBiz(certID As String, certPass As String, certDN As String, Optional certNumber As String = "", Optional notLoginShow As Boolean = False, Optional certLib As Object = Nothing) As Boolean
+    Public Function certLoginBiz(certID As String, certPass As String, certDN As String, Optional certNumber As String = "", Optional notLoginShow As Boolean = False, Optional ByRef certLib As Object = Nothing) As Boolean
         Dim pCertLib As AXCROSSCERTLib.AxCrossCert
         Dim login_userdn As String
 

@@ -160,7 +160,7 @@ Module modEMRCert
         Dim oElmt1 As XmlElement
         Dim tempPath As String
 
-        tempPath = APPPATH & "\temp\xmljinryo.xml"
+        tempPath = BasePath & "\temp\xmljinryo.xml"
 
         If Dir(tempPath, FileAttribute.Normal) <> "" Then
             Kill(tempPath)
