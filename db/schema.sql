@@ -1,7 +1,7 @@
 -- Tables of the EMR database that the certificate part reads and writes, in their plainest form.
 -- Dates are yyyyMMdd text: the code writes '' into them.
-CREATE DATABASE IF NOT EXISTS dalsanix DEFAULT CHARACTER SET utf8;
-CREATE DATABASE IF NOT EXISTS smartcms DEFAULT CHARACTER SET utf8;
+CREATE DATABASE IF NOT EXISTS dalsanix DEFAULT CHARACTER SET utf8mb4;
+CREATE DATABASE IF NOT EXISTS smartcms DEFAULT CHARACTER SET utf8mb4;
 USE dalsanix;
 
 CREATE TABLE IF NOT EXISTS setup (

@@ -7,7 +7,6 @@ if ! mysqladmin ping >/dev/null 2>&1; then
   service mariadb start >/dev/null || { mkdir -p /run/mysqld; mysqld_safe >/dev/null 2>&1 & }
   for i in $(seq 30); do mysqladmin ping >/dev/null 2>&1 && break; sleep 1; done
 fi
-mysql -e "SET GLOBAL old_mode = 'UTF8_IS_UTF8MB3,NO_NULL_COLLATION_IDS'"  # MySql.Data 6.9 reads the collation ids
 mysql < db/schema.sql
 mysql <<'SQL'
 CREATE USER IF NOT EXISTS 'dalsanix'@'127.0.0.1' IDENTIFIED BY 'dalsanix';

@@ -13,7 +13,7 @@ trap 'kill $pids 2>/dev/null || true' EXIT
 mono stubs/HospitalService/bin/Debug/net48/HospitalService.exe 7102 > build/hospital-service.log &
 pids="$pids $!"
 mono stubs/CertServer/bin/Debug/net48/CertServer.exe 7101 build/server-certs \
-  "Server=127.0.0.1;Port=3306;Uid=dalsanix;Pwd=dalsanix;Database=smartcms;CharSet=utf8" > build/cert-server.log &
+  "Server=127.0.0.1;Port=3306;Uid=dalsanix;Pwd=dalsanix;Database=smartcms;CharSet=utf8mb4" > build/cert-server.log &
 pids="$pids $!"
 if [ -z "$DISPLAY" ]; then Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & pids="$pids $!"; export DISPLAY=:99; fi
 sleep 1

@@ -17,19 +17,6 @@ Module CertServer
         certFolder = args(1)
         connStr = args(2)
         Console.OutputEncoding = New UTF8Encoding(False)
-        ' MySql.Data 6.9 cannot open a connection to MariaDB 10.10 or later (SHOW COLLATION lists
-        ' collations with a NULL id) unless that server runs with old_mode NO_NULL_COLLATION_IDS.
-        Try
-            Using con As New MySqlConnection(connStr)
-                con.Open()
-            End Using
-        Catch ex As Exception
-            MySqlConnection.ClearAllPools()
-            Console.WriteLine("database check failed: " & ex.Message)
-            If TypeOf ex Is InvalidCastException Then
-                Console.WriteLine("hint: run MariaDB with --old-mode=UTF8_IS_UTF8MB3,NO_NULL_COLLATION_IDS")
-            End If
-        End Try
         Dim listener As New TcpListener(IPAddress.Loopback, CInt(args(0)))
         listener.Start()
         Console.WriteLine(Now.ToString("yyyy-MM-dd HH:mm:ss") & " listening on 127.0.0.1:" & args(0))
