@@ -90,3 +90,19 @@ Public Class UserAnswers
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
 End Class
+
+Public Module UserActions
+    ''' <summary>What a mouse click on the control raises (for controls without PerformClick).</summary>
+    Public Sub UserClick(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The texts of one column of a sheet, top to bottom.</summary>
+    Public Function ColumnTexts(sheet As FarPoint.Win.Spread.SheetView, column As Integer) As String()
+        Return Enumerable.Range(0, sheet.RowCount).Select(Function(r) sheet.Cells(r, column).Text).ToArray()
+    End Function
+
+    Public Function RowOf(sheet As FarPoint.Win.Spread.SheetView, userId As String) As Integer
+        Return Array.IndexOf(ColumnTexts(sheet, 0), userId)
+    End Function
+End Module
