@@ -85,7 +85,8 @@ Public Class frmEMRCertHospital
         txtHpTel.Text = hosR.hpTel
         txtEmail.Text = hosR.Email
         txtMemo.Text = hosR.Memo
-
+        ' The buttons start disabled; a shown hospital can be saved, deleted or cleared.
+        cmdSave.Enabled = True : cmdDel.Enabled = True : cmdCancel.Enabled = True
     End Sub
 
     Private Sub Button_Click(sender As Object, e As EventArgs) Handles cmdSave.Click, cmdDel.Click, cmdCancel.Click

@@ -688,6 +688,7 @@ Public Class frmEMRCertManagement
     ''' that every list and button relies on.
     ''' </summary>
     Public Sub firstSetting(ByVal tserverIP As String, tserverPort As Long)
+        dbCon = myCon
         serverIP = tserverIP
         serverPort = tserverPort
         ' Going through the formatted string drops the time of day, so the picker starts at

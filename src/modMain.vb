@@ -7,6 +7,9 @@ Module modMain
     Public Sub Main()
         Dim settings As Specialized.NameValueCollection = ConfigurationManager.AppSettings
         Application.EnableVisualStyles()
+        ' Under Mono a service call made on the window thread can wait for itself through the
+        ' window's synchronization context and hang until its timeout; the calls need none.
+        WindowsFormsSynchronizationContext.AutoInstall = False
         myCon = New MySql.Data.MySqlClient.MySqlConnection(settings("DBConnection"))
         myCon.Open()
         WSREC.DBDir = settings("DBName")

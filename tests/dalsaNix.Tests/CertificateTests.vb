@@ -4,9 +4,9 @@
 ''' </summary>
 <TestFixture>
 Public Class CertificateTests
-    Private Const Dn As String = "CN=doc01, OU=EMR, O=dalsaNix Test, C=KR"
+    Friend Const Dn As String = "CN=doc01, OU=EMR, O=dalsaNix Test, C=KR"
 
-    Private Shared Function Type(password As String, ParamArray buttons() As String) As Action(Of Form)
+    Friend Shared Function Type(password As String, ParamArray buttons() As String) As Action(Of Form)
         Return Sub(f)
                    UserAnswers.Find(Of TextBox)(f, "txtPassword").Text = password
                    For Each button In buttons
@@ -15,7 +15,7 @@ Public Class CertificateTests
                End Sub
     End Function
 
-    Private Shared Function PickCertificate(password As String) As Action(Of Form)
+    Friend Shared Function PickCertificate(password As String) As Action(Of Form)
         Return Sub(f)
                    UserAnswers.Find(Of ListBox)(f, "lstCert").SelectedIndex = 0
                    Type(password, "cmdOk")(f)

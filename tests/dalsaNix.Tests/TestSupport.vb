@@ -11,6 +11,7 @@ Public Class TestSupport
 
     <OneTimeSetUp>
     Public Sub OpenDatabase()
+        WindowsFormsSynchronizationContext.AutoInstall = False ' as the start does
         Dim settings = System.Configuration.ConfigurationManager.AppSettings
         myCon = New MySql.Data.MySqlClient.MySqlConnection(settings("DBConnection"))
         myCon.Open()
