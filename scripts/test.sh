@@ -25,5 +25,6 @@ pids="$pids $!"
 if [ -z "$DISPLAY" ]; then Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 & pids="$pids $!"; export DISPLAY=:97; fi
 sleep 2
 export MONO_IOMAP=all
-mono ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe $TBIN/dalsaNix.Tests.dll \
+PKGS=$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')
+mono $PKGS/nunit.consolerunner/3.16.3/tools/nunit3-console.exe $TBIN/dalsaNix.Tests.dll \
   --inprocess --noresult --labels=After "$@"
