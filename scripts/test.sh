@@ -17,13 +17,8 @@ mkdir -p build/test-certs && cp build/certs/doc01.p12 build/test-certs/
 
 pids=""
 trap 'kill $pids 2>/dev/null || true' EXIT
-mono stubs/HospitalService/bin/Debug/net48/HospitalService.exe 17102 > build/hospital-service.log &
-pids="$pids $!"
-mono stubs/CertServer/bin/Debug/net48/CertServer.exe 17101 build/server-certs \
-  "Server=127.0.0.1;Port=3306;Uid=dalsanix;Pwd=dalsanix;Database=smartcms;CharSet=utf8mb4" > build/cert-server.log &
-pids="$pids $!"
-if [ -z "$DISPLAY" ]; then Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 & pids="$pids $!"; export DISPLAY=:97; fi
-sleep 2
+. scripts/stand-ins.sh
+start_stand_ins 17101 17102 97
 export MONO_IOMAP=all
 PKGS=$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')
 mono $PKGS/nunit.consolerunner/3.16.3/tools/nunit3-console.exe $TBIN/dalsaNix.Tests.dll \
