@@ -395,7 +395,6 @@ Namespace FarPoint.Win.Spread
                         Dim cr As New Rectangle(kv.Value.X, y, kv.Value.Width, h)
                         Dim d = row.Data(kv.Key, False)
                         Dim back = rowBack
-                        If d IsNot Nothing AndAlso Not d.BackColor.IsEmpty Then back = d.BackColor
                         If active AndAlso rowMode Then back = selBack
                         Using b As New SolidBrush(back)
                             g.FillRectangle(b, cr)

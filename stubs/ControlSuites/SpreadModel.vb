@@ -207,7 +207,6 @@ Namespace FarPoint.Win.Spread
     Friend Class CellData
         Public Value As Object
         Public ForeColor As Color = Color.Empty
-        Public BackColor As Color = Color.Empty
     End Class
 
     ''' <summary>A data row of a sheet: its cells travel with it when rows are sorted.</summary>
@@ -393,16 +392,6 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(v As Color)
                 SetAll(Sub(d) d.ForeColor = v)
-            End Set
-        End Property
-
-        Public Property BackColor As Color
-            Get
-                Dim d = First()
-                Return If(d Is Nothing, Color.Empty, d.BackColor)
-            End Get
-            Set(v As Color)
-                SetAll(Sub(d) d.BackColor = v)
             End Set
         End Property
     End Class
