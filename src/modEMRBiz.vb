@@ -247,7 +247,6 @@ memberDelete_return:
     End Function
 
     Function memberInquery(dbCon As MySqlConnection, hosR As hospitalRecord) As Boolean
-        Dim wRecv As String = ""
         Dim wMsg As String = ""
 
         Dim memberInqueryClient As New MiratraSecureSocketLayerIntfSoapClient
