@@ -326,6 +326,7 @@ Public Class frmEMRCertHospital
     Private Sub hospitalClear()
 
         cmbYoyangkiho.Items.Clear()
+        Call YoyangKihoComboSet()
 
         txtHospitalName.Text = ""
         txtID.Text = ""

@@ -142,7 +142,7 @@ Public Class frmEMRCertManagement
                 QueryStr = QueryStr & "  																					FROM doctor "
                 QueryStr = QueryStr & "																						WHERE doctor_code= m.user_jinchal "
                 QueryStr = QueryStr & "																						AND ((doctor_jungji = '' AND doctor_ymd <= '" & Format(Ymd, "yyyyMMdd") & "' ) "
-                QueryStr = QueryStr & "																								OR ( doctor_jungji <> '' AND doctor_jungji <='" & Format(Ymd, "yyyyMMdd") & "' AND doctor_jungji >='" & Format(Ymd, "yyyyMMdd") & "')) )) "
+                QueryStr = QueryStr & "																								OR ( doctor_jungji <> '' AND doctor_ymd <='" & Format(Ymd, "yyyyMMdd") & "' AND doctor_jungji >='" & Format(Ymd, "yyyyMMdd") & "')) )) "
                 QueryStr = QueryStr & "					WHEN m.user_bu = '11' then concat(m.user_jinchal,' ',  ( SELECT bsb_stationname "
                 QueryStr = QueryStr & "																					FROM bsbase WHERE bsb_index=1 AND bsb_station = m.user_jinchal) )"
                 QueryStr = QueryStr & "					ELSE  CONCAT(m.user_jinchal,' ',  ( SELECT kt_myung "
@@ -152,7 +152,7 @@ Public Class frmEMRCertManagement
                 QueryStr = QueryStr & "					ELSE '0 일반사용자' END as user_part,"
                 QueryStr = QueryStr & "			DATE_FORMAT(m.user_certsymd, '%Y-%m-%d') as certsdate,"
                 QueryStr = QueryStr & "			DATE_FORMAT(m.user_certeymd, '%Y-%m-%d') as certedate, "
-                QueryStr = QueryStr & "			IF(ISNULL(m.user_certeymd), DATEDIFF(now(), m.user_certeymd ),'0' ) as certstatus, "
+                QueryStr = QueryStr & "			IF(NOT ISNULL(m.user_certeymd), DATEDIFF(now(), m.user_certeymd ),'0' ) as certstatus, "
                 QueryStr = QueryStr & "			m.user_certnumber, DATE_FORMAT(m.user_certdate, '%Y-%m-%d') as user_certdate"
                 QueryStr = QueryStr & "  FROM member m  "
                 QueryStr = QueryStr & " WHERE m.user_jungji > '" & Format(Ymd, "yyyyMMdd") & "' "
@@ -175,7 +175,7 @@ Public Class frmEMRCertManagement
                 QueryStr = QueryStr & "  																					FROM doctor "
                 QueryStr = QueryStr & "																						WHERE doctor_code= m.user_jinchal "
                 QueryStr = QueryStr & "																						AND ((doctor_jungji = '' AND doctor_ymd <= '" & Format(Ymd, "yyyyMMdd") & "' ) "
-                QueryStr = QueryStr & "																								OR ( doctor_jungji <> '' AND doctor_jungji <='" & Format(Ymd, "yyyyMMdd") & "' AND doctor_jungji >='" & Format(Ymd, "yyyyMMdd") & "')) ))"
+                QueryStr = QueryStr & "																								OR ( doctor_jungji <> '' AND doctor_ymd <='" & Format(Ymd, "yyyyMMdd") & "' AND doctor_jungji >='" & Format(Ymd, "yyyyMMdd") & "')) ))"
                 QueryStr = QueryStr & "					WHEN m.user_bu = '11' then concat(m.user_jinchal,' ',  ( SELECT bsb_stationname "
                 QueryStr = QueryStr & "																					FROM bsbase WHERE bsb_index=1 AND bsb_station = m.user_jinchal) )"
                 QueryStr = QueryStr & "					ELSE  CONCAT(m.user_jinchal,' ',  ( SELECT kt_myung "
@@ -185,7 +185,7 @@ Public Class frmEMRCertManagement
                 QueryStr = QueryStr & "					ELSE '0 일반사용자' END as user_part,"
                 QueryStr = QueryStr & "			DATE_FORMAT(c.valid_from, '%Y-%m-%d') as certsdate,"
                 QueryStr = QueryStr & "			DATE_FORMAT(c.valid_to, '%Y-%m-%d') as certedate, "
-                QueryStr = QueryStr & "			IF(ISNULL(m.user_certeymd), DATEDIFF(now(), c.valid_from ),'0' ) as certstatus, "
+                QueryStr = QueryStr & "			IF(NOT ISNULL(c.valid_to), DATEDIFF(now(), c.valid_to ),'0' ) as certstatus, "
                 QueryStr = QueryStr & "			user_certnumber, DATE_FORMAT(user_certdate, '%Y-%m-%d') as user_certdate"
                 QueryStr = QueryStr & "  FROM member m, smartcms.kms_cert c "
                 ' Members without a smartcms.kms_cert row matching user_certid are left out of
@@ -330,10 +330,10 @@ Public Class frmEMRCertManagement
         sQuery = sQuery & vbLf & "			CONCAT(user_bu,' ',  (SELECT kt_myung FROM kt WHERE kt_code = concat('18', user_bu))) AS user_bu,"
         sQuery = sQuery & vbLf & "			CASE WHEN user_bu = '06' THEN "
         ' LIMIT 1 keeps each name lookup a single value, because a scalar subquery returning
-        ' several rows is a MySQL error. The second doctor branch matches only a doctor_jungji
-        ' equal to Ymd, since it is bounded by Ymd on both sides.
+        ' several rows is a MySQL error. The second doctor branch matches a doctor who started on
+        ' or before Ymd and stops on or after it.
         sQuery = sQuery & vbLf & "			          CONCAT( user_jinchal, ' ',  ( SELECT doctor_myung FROM doctor WHERE doctor_code= user_jinchal AND ((doctor_jungji = '' AND doctor_ymd <= '" & Ymd & "' ) "
-        sQuery = sQuery & vbLf & "																	    	OR ( doctor_jungji <> '' AND doctor_jungji <='" & Ymd & "' AND doctor_jungji >='" & Ymd & "')) LIMIT 1 )) "
+        sQuery = sQuery & vbLf & "																	    	OR ( doctor_jungji <> '' AND doctor_ymd <='" & Ymd & "' AND doctor_jungji >='" & Ymd & "')) LIMIT 1 )) "
         sQuery = sQuery & vbLf & "					 WHEN user_bu = '11' THEN "
         sQuery = sQuery & vbLf & "               CONCAT(user_jinchal,' ',  ( SELECT bsb_stationname FROM bsbase WHERE bsb_index=1 AND bsb_station = user_jinchal LIMIT 1) )"
         sQuery = sQuery & vbLf & "					 ELSE CONCAT(user_jinchal,' ',  ( SELECT kt_myung FROM kt WHERE kt_code = concat('19' , user_jinchal) )) "
@@ -616,14 +616,15 @@ Public Class frmEMRCertManagement
     End Sub
 
     ''' <summary>
-    ''' The dialog opens only when its firstSetting(dbCon) succeeds. Afterwards hospital info is
-    ''' re-read so hosR reflects a new registration.
+    ''' The dialog opens only when no hospital dialog is open yet and its firstSetting(dbCon)
+    ''' succeeds. Afterwards hospital info is re-read so hosR reflects a new registration.
     ''' </summary>
     Private Sub hospitalAdd()
         Dim xFrm As New frmEMRCertHospital
         If FormActing("frmEMRCertHospital") Then
             xFrm.Close()
             xFrm = Nothing
+            Exit Sub
         End If
 
         With xFrm

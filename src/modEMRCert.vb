@@ -15,6 +15,7 @@ Module modEMRCert
         tForm.ShowDialog()
         SignKoreaLogin = tForm.nLogin
         certPass = tForm.certPass
+        tForm.Dispose()
         tForm = Nothing
     End Function
     ''' <summary>

@@ -90,19 +90,22 @@ Friend Module modNice
         Dim errcode(512) As Byte
 
         signRequestNice = False
-        RetVal = NicePosSign(66, SeBuf, ReBuf, HexString, errcode)
+        Try
+            RetVal = NicePosSign(66, SeBuf, ReBuf, HexString, errcode)
 
-        If RetVal > 0 Then
-            tmpMsg = Text.Encoding.Default.GetString(errcode)
+            If RetVal > 0 Then
+                tmpMsg = Text.Encoding.Default.GetString(errcode)
 
-            If System.IO.File.Exists(strSign_File_path) = True Then
-                FileCopy(strSign_File_path, signFile)
-                signRequestNice = True
+                If System.IO.File.Exists(strSign_File_path) = True Then
+                    FileCopy(strSign_File_path, signFile)
+                    signRequestNice = True
+                End If
             End If
-        End If
-
-        ' Reached whether or not a signature was captured, so the port opened above is released.
-        ClosePort()
+        Finally
+            ' Reached whether or not a signature was captured or copied, so the port opened above
+            ' is released.
+            ClosePort()
+        End Try
     End Function
 
 End Module

@@ -74,7 +74,7 @@ Public Class HospitalTests
         Assert.That(answers.Messages.Single(), Does.Contain("승인완료된 요양기관은 삭제할 수 없습니다"))
 
         h.cmdCancel.PerformClick()
-        Assert.That(h.cmbYoyangkiho.Items.Count & h.txtID.Text & h.txtTel.Text, [Is].EqualTo("0"))
+        Assert.That(h.cmbYoyangkiho.Items.Count & h.txtID.Text & h.txtTel.Text, [Is].EqualTo("1"))
         h.cmdEnd.PerformClick()
         Assert.That(h.IsDisposed, [Is].True)
     End Sub
@@ -93,6 +93,11 @@ Public Class HospitalTests
         Assert.That(answers.Messages(0), Does.StartWith("해당 요양기관은 등록되지 않았습니다.!!"))
         form.Show()
         Assert.That(form.cmdAdd.Visible And form.txtCertNumber.Visible And Not form.txtCertID.Enabled)
+        Dim openDialog As New frmEMRCertHospital
+        openDialog.Show()
+        Call New UserAnswers().Run(Sub() form.cmdAdd.PerformClick())
+        Assert.That(Application.OpenForms.OfType(Of frmEMRCertHospital).Count, [Is].EqualTo(1), "no second hospital dialog")
+        openDialog.Close()
 
         form.sprUserList.ClickCell(RowOf(form.sprUserList.Sheets(0), "doc01"), 0, MouseButtons.Left)
         Call New UserAnswers(CertificateTests.PickCertificate("1234")).Run(Sub() form.cmdInsert.PerformClick())
