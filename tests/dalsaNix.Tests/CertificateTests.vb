@@ -1,5 +1,5 @@
 ''' <summary>
-''' The certificate dialogs and calls the rest of the EMR makes (jobs 11-14), with the sample
+''' The certificate dialogs and calls the rest of the EMR makes, with the sample
 ''' certificate doc01 (password 1234) alone in the test certificate folder.
 ''' </summary>
 <TestFixture>

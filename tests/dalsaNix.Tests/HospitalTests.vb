@@ -1,8 +1,8 @@
 Imports System.Net
 
 ''' <summary>
-''' Path "3": the hospital-registration dialog against the service stand-in (jobs 7-10) and the
-''' member certificates registered, renewed and deleted through it (jobs 2, 4-6). Each test takes
+''' Path "3": the hospital-registration dialog against the service stand-in and the
+''' member certificates registered, renewed and deleted through it. Each test takes
 ''' a hospital number of its own, since the service keeps what it is sent.
 ''' </summary>
 <TestFixture>

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The management window on path "2" (certificate-management server): user list, row click,
-''' sort and search, certificate list, register / renew / delete (jobs 1-6).
+''' sort and search, certificate list, register / renew / delete.
 ''' </summary>
 <TestFixture>
 Public Class ManagementTests

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Xml
 
-''' <summary>Record XML for signing (job 16), CertListSeek (job 15) and the signature pads (job 17).</summary>
+''' <summary>Record XML for signing, CertListSeek and the signature pads.</summary>
 <TestFixture>
 Public Class RecordTests
     Private Shared Function Fields(count As Integer, Optional prefix As String = "v") As String
