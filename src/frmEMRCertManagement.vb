@@ -55,8 +55,8 @@ Public Class frmEMRCertManagement
         ' DeleteCert sets to '2'. "1" allows only renew and delete. "2" allows only register, and
         ' only when Setup31 is "2" or "3"; otherwise the buttons keep their previous state.
         ' Anything else, empty included, allows only register.
-        Dim userPart As String = SheetData.Cells(e.Row, 10).Text  '상태
-        Select Case userPart
+        Dim certStatus As String = SheetData.Cells(e.Row, 10).Text  '상태
+        Select Case certStatus
             Case "1"
                 cmdInsert.Enabled = False
                 cmdUpdate.Enabled = True
@@ -100,7 +100,7 @@ Public Class frmEMRCertManagement
         Dim nSheet As Integer = tabCert.SelectedTabIndex
         ' The user tab always lists as of the current time; only the list tab uses dtpYmd.
         Dim Ymd As Date = Now
-        Dim nEnd As Integer
+        Dim userSheet As Integer
         If nSheet = 1 Then
             Ymd = dtpYmd.Value
             ' This is the filter code for CertList: "0" in use, "1" expired, "2" all. With neither
@@ -117,8 +117,8 @@ Public Class frmEMRCertManagement
             End Select
             CertList(Ymd, nEndParam)
         Else
-            nEnd = sprUserList.ActiveSheetIndex
-            userList(nEnd, Ymd)
+            userSheet = sprUserList.ActiveSheetIndex
+            userList(userSheet, Ymd)
         End If
 
 
@@ -233,7 +233,7 @@ Public Class frmEMRCertManagement
             certbu = Trim(DR.Item("user_bu") & "")
             certjinchal = Trim(DR.Item("user_jinchal") & "")
             certpart = Trim(DR.Item("user_part") & "")
-            Dim sayu As Long
+            Dim remainDay As Long
             If JobGubun = 1 Then
                 certstatus = 0
                 If Not IsDBNull(Trim(DR.Item("certedate") & "")) Then
@@ -243,14 +243,14 @@ Public Class frmEMRCertManagement
                     ' Counts days from Ymd to the end date, both ends included. For example, an
                     ' end date 10 days after Ymd gives 11 (status 2), an end date equal to Ymd
                     ' gives 1 (status 2), and one day before Ymd gives 0 (status 3).
-                    sayu = DateDiff(DateInterval.Day, Ymd, certedate, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 1
+                    remainDay = DateDiff(DateInterval.Day, Ymd, certedate, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 1
                     ' The thresholds are: 0 or less is 3 (gray), 1 to 14 is 2 (red), 15 to 29 is 1
                     ' (light red), and 30 or more stays 0 with the default color.
-                    If sayu <= 0 Then
+                    If remainDay <= 0 Then
                         certstatus = 3
-                    ElseIf sayu < 15 Then
+                    ElseIf remainDay < 15 Then
                         certstatus = 2
-                    ElseIf sayu < 30 Then
+                    ElseIf remainDay < 30 Then
                         certstatus = 1
                     End If
                 End If
@@ -611,7 +611,7 @@ Public Class frmEMRCertManagement
         Me.Close()
     End Sub
 
-    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdAdd.Click
+    Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles cmdAdd.Click
         hospitalAdd()
     End Sub
 
