@@ -59,15 +59,14 @@ Public Class frmEMRCertHospital
     Private Sub cmbYoyangkiho_Click(sender As Object, e As EventArgs) Handles cmbYoyangkiho.Click
         Dim HosR As New modEMRBiz.hospitalRecord
 
-        If (Trim(Trim(Mid(cmbYoyangkiho.Text, 1, 8))) <> "") AndAlso (Trim(Trim(Mid(cmbYoyangkiho.Text, 10, 2))) <> "") Then
-            Call modEMRBiz.hospitalLoad(modCommon.myCon, Trim(Trim(Mid(cmbYoyangkiho.Text, 10, 2))), HosR)
+        If (Trim(Mid(cmbYoyangkiho.Text, 1, 8)) <> "") AndAlso (Trim(Mid(cmbYoyangkiho.Text, 10, 2)) <> "") Then
+            Call modEMRBiz.hospitalLoad(modCommon.myCon, Trim(Mid(cmbYoyangkiho.Text, 10, 2)), HosR)
             Call hospitalDisplay(HosR)
         End If
     End Sub
 
     Private Sub hospitalDisplay(ByVal hosR As modEMRBiz.hospitalRecord)
-        Dim tmp As String = hosR.Yoyangkiho
-        cmbYoyangkiho.Text = tmp & " " & hosR.Saup & " " & hosR.hospitalName
+        cmbYoyangkiho.Text = hosR.Yoyangkiho & " " & hosR.Saup & " " & hosR.hospitalName
         txtHospitalName.Text = hosR.hospitalName ' 병원명
         txtID.Text = hosR.ID            ' 병원 아이디
         txtPassword.Text = hosR.Password    ' 패스워드
@@ -350,7 +349,7 @@ Public Class frmEMRCertHospital
 
         Dim objcon As New ServiceReference1.MiratraSecureSocketLayerIntfSoapClient
         Dim objReq As New ServiceReference1.CorpAddRequest
-        Dim objRss As New ServiceReference1.CorpAddResponse
+        Dim objRs As New ServiceReference1.CorpAddResponse
 
         objReq.RequestHeader = New ServiceReference1.Hdr
         objReq.RequestHeader.userid = hosR.ID
@@ -369,14 +368,14 @@ Public Class frmEMRCertHospital
         objReq.email = hosR.Email
         objReq.emrcode = hosR.companyCode
         objReq.remark = hosR.Memo
-        objRss = objcon.CorpAdd(objReq)
+        objRs = objcon.CorpAdd(objReq)
 
-        If Trim(objRss.status) = "" Then
+        If Trim(objRs.status) = "" Then
             modCommon.Msg("응답이 없습니다.!!")
             Return False
         End If
 
-        Select Case UCase(modEMRBiz.recvStatusSeek(objRss.reason, tVal))
+        Select Case UCase(modEMRBiz.recvStatusSeek(objRs.reason, tVal))
             Case Is = "SUCCESS"
                 corpAdd = True
             Case Is = "WARNING"
@@ -389,7 +388,7 @@ Public Class frmEMRCertHospital
 
 
         objReq = Nothing
-        objRss = Nothing
+        objRs = Nothing
 
     End Function
 

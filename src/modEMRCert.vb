@@ -68,11 +68,9 @@ Module modEMRCert
     Public Function SignKoreaVerification(signedData As String, ByRef verificationData As String) As Boolean
         Dim tForm As frmEMRCert = New frmEMRCert()
         Dim CertCon As AxSKCOMMAXLib.AxSKCommAX = tForm.skcCert
-        Dim tempStr As String
-        tempStr = CertCon.VerifyDataB64(signedData, 0)
         ' verificationData is assigned before the check, so on failure the caller still receives
         ' whatever text the control returned.
-        verificationData = tempStr
+        verificationData = CertCon.VerifyDataB64(signedData, 0)
         If Trim(verificationData) = "" Then
             SignKoreaVerification = False
             Exit Function
