@@ -88,31 +88,31 @@ Module modEMRBiz
 
         ' Hyphens are stripped first so the Left/Mid slices count digits only. Example: postal
         ' "123-456" becomes "123456", giving Post1 "123" and Post2 "456".
-        Dim jumin As String = Replace(Global.pelnodexModCommon.modCommon.ServerSetupRead(Saup, "069"), "-", "")
-        Dim Post As String = Replace(Global.pelnodexModCommon.modCommon.ServerSetupRead(Saup, "011"), "-", "")
+        Dim jumin As String = Replace(ServerSetupRead(Saup, "069"), "-", "")
+        Dim Post As String = Replace(ServerSetupRead(Saup, "011"), "-", "")
 
         hosR.Saup = Saup
-        hosR.Yoyangkiho = Global.pelnodexModCommon.modCommon.ServerSetupRead(Saup, "001")
-        hosR.hospitalName = Global.pelnodexModCommon.modCommon.ServerSetupRead(Saup, "005")
+        hosR.Yoyangkiho = ServerSetupRead(Saup, "001")
+        hosR.hospitalName = ServerSetupRead(Saup, "005")
         ' The service login ID is the same value as Yoyangkiho.
         hosR.ID = hosR.Yoyangkiho
 
         ' These keys are read under "00" rather than the given Saup, so every Saup shares them.
-        hosR.Password = Global.pelnodexModCommon.modCommon.ServerSetupRead("00", "190")
-        hosR.Daepyo = Global.pelnodexModCommon.modCommon.ServerSetupRead(Saup, "006")
-        hosR.Damdang = Global.pelnodexModCommon.modCommon.ServerSetupRead("00", "191")
+        hosR.Password = ServerSetupRead("00", "190")
+        hosR.Daepyo = ServerSetupRead(Saup, "006")
+        hosR.Damdang = ServerSetupRead("00", "191")
         ' The 13-digit value splits 6 + 7; shorter input gives shorter or empty parts instead of
         ' an error.
         hosR.Jumin1 = Left(jumin, 6)
         hosR.Jumin2 = Mid(jumin, 7, 7)
         hosR.Post1 = Left(Post, 3)
         hosR.Post2 = Mid(Post, 4, 3)
-        hosR.Juso1 = Global.pelnodexModCommon.modCommon.ServerSetupRead(Saup, "012")
+        hosR.Juso1 = ServerSetupRead(Saup, "012")
         hosR.Juso2 = ""
-        hosR.Tel = Global.pelnodexModCommon.modCommon.ServerSetupRead(Saup, "008")
-        hosR.hpTel = Global.pelnodexModCommon.modCommon.ServerSetupRead("00", "192")
-        hosR.Fax = Global.pelnodexModCommon.modCommon.ServerSetupRead(Saup, "009")
-        hosR.Email = Global.pelnodexModCommon.modCommon.ServerSetupRead("00", "193")
+        hosR.Tel = ServerSetupRead(Saup, "008")
+        hosR.hpTel = ServerSetupRead("00", "192")
+        hosR.Fax = ServerSetupRead(Saup, "009")
+        hosR.Email = ServerSetupRead("00", "193")
         hosR.Memo = ""
         ' With no Damdang set, requests go out with an empty password.
         If Trim(hosR.Damdang) = "" Then hosR.Password = ""
@@ -163,7 +163,7 @@ Module modEMRBiz
         If Trim(certDN) = "" Then GoTo memberAdd_return
         certNumber = certLib.GetRFromKey(certDN, "")
         If Trim(certNumber) = "" Then
-            Call Global.pelnodexModCommon.modCommon.Msg("인증서 본인확인 정보가 누락되었습니다.", MessageBoxButtons.OK, 1, "")
+            Call Msg("인증서 본인확인 정보가 누락되었습니다.", MessageBoxButtons.OK, 1, "")
             GoTo memberAdd_return
         End If
         CertInfo = certLib.GetCertInfo(certDN)
@@ -198,7 +198,7 @@ Module modEMRBiz
         memberAddReq = Nothing
 
         If Trim$(memberAddRes.reason) = "" Then
-            Call Global.pelnodexModCommon.modCommon.Msg("응답이 없습니다.!!", MessageBoxButtons.OK, 1, "")
+            Call Msg("응답이 없습니다.!!", MessageBoxButtons.OK, 1, "")
             memberAdd = False : GoTo memberAdd_return
         End If
 
@@ -230,7 +230,7 @@ memberAdd_return:
         memberDeleteReq = Nothing
 
         If Trim$(memberDeleteRes.status) = "" Then
-            Call Global.pelnodexModCommon.modCommon.Msg("응답이 없습니다.!!", MessageBoxButtons.OK, 1, "")
+            Call Msg("응답이 없습니다.!!", MessageBoxButtons.OK, 1, "")
             memberDelete = False : GoTo memberDelete_return
         End If
 
@@ -239,9 +239,9 @@ memberAdd_return:
             Case "SUCCESS"
                 memberDelete = True
             Case "WARNING"
-                memberDelete = True : Call Global.pelnodexModCommon.modCommon.Msg(wMsg, MessageBoxButtons.OK, 1, "")
+                memberDelete = True : Call Msg(wMsg, MessageBoxButtons.OK, 1, "")
             Case Else
-                memberDelete = False : Call Global.pelnodexModCommon.modCommon.Msg(wMsg, MessageBoxButtons.OK, 1, "")
+                memberDelete = False : Call Msg(wMsg, MessageBoxButtons.OK, 1, "")
         End Select
 memberDelete_return:
     End Function
@@ -260,7 +260,7 @@ memberDelete_return:
         memberInqueryRes = memberInqueryClient.MemberInquery(memberInqueryReq)
 
         If Trim$(memberInqueryRes.status) = "" Then
-            Call Global.pelnodexModCommon.modCommon.Msg("응답이 없습니다.!!", MessageBoxButtons.OK, 1, "")
+            Call Msg("응답이 없습니다.!!", MessageBoxButtons.OK, 1, "")
             memberInquery = False : GoTo memberInquery_return
         End If
 
@@ -268,10 +268,10 @@ memberDelete_return:
             Case "SUCCESS"
                 memberInquery = True
             Case "WARNING"
-                memberInquery = True : Call Global.pelnodexModCommon.modCommon.Msg(wMsg, MessageBoxButtons.OK, 1, "")
+                memberInquery = True : Call Msg(wMsg, MessageBoxButtons.OK, 1, "")
             Case Else
                 ' A failure skips the member list processing below.
-                memberInquery = False : Call Global.pelnodexModCommon.modCommon.Msg(wMsg, MessageBoxButtons.OK, 1, "") : GoTo memberInquery_return
+                memberInquery = False : Call Msg(wMsg, MessageBoxButtons.OK, 1, "") : GoTo memberInquery_return
         End Select
 
         xmlToType(dbCon, memberInqueryRes.reason)
@@ -309,11 +309,11 @@ memberInquery_return:
 
         clR.certID = ""
         clR.certSSN = ""
-        clR.certDN = Global.pelnodexModCommon.modCommon.GetStr(oNode("Userdn").InnerText, 0)
-        clR.certNumber = Global.pelnodexModCommon.modCommon.GetStr(oNode("Getr").InnerText, 0)
-        clR.certSDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode("ValidFrom").InnerText, 1, 10), 0), "-", "")
-        clR.certEDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode("ValidTo").InnerText, 1, 10), 0), "-", "")
-        clR.certDate = Replace(Global.pelnodexModCommon.modCommon.GetStr(Mid(oNode("RegDate").InnerText, 1, 10), 0), "-", "")
+        clR.certDN = GetStr(oNode("Userdn").InnerText, 0)
+        clR.certNumber = GetStr(oNode("Getr").InnerText, 0)
+        clR.certSDate = Replace(GetStr(Mid(oNode("ValidFrom").InnerText, 1, 10), 0), "-", "")
+        clR.certEDate = Replace(GetStr(Mid(oNode("ValidTo").InnerText, 1, 10), 0), "-", "")
+        clR.certDate = Replace(GetStr(Mid(oNode("RegDate").InnerText, 1, 10), 0), "-", "")
         clR.certStatus = "0"
         clR.remainDay = 0
 
@@ -326,7 +326,7 @@ memberInquery_return:
             ' Values are escaped because the statement is built by string concatenation.
             mQuery = mQuery + " user_certdate = '" + MySqlHelper.EscapeString(clR.certDate) + "' "
             mQuery = mQuery + " WHERE user_id = '" + MySqlHelper.EscapeString(seekUser) + "' "
-            Call Global.pelnodexModCommon.modCommon.My_EXECUTE(dbCon, mQuery, "")
+            Call My_EXECUTE(dbCon, mQuery, "")
         End If
     End Sub
 
@@ -336,7 +336,7 @@ memberInquery_return:
 
         wQuery = " SELECT user_id FROM member "
         wQuery = wQuery + " WHERE user_certnumber = '" + MySqlHelper.EscapeString(certNumber) + "' "
-        pRs = Global.pelnodexModCommon.modCommon.My_SELECT(Global.pelnodexModCommon.modCommon.myCon, wQuery, "")
+        pRs = My_SELECT(myCon, wQuery, "")
 
         ' When several members share the number, the first row's user_id is used; a DBNull value
         ' becomes "" through the & "".
@@ -373,7 +373,7 @@ memberInquery_return:
 
         ' The DN match ignores case.
         If UCase(certDN) <> UCase(login_userdn) Then
-            Call Global.pelnodexModCommon.modCommon.Msg("로그인한 사용자의 인증서가 아닙니다.!!", MessageBoxButtons.OK, 1, "")
+            Call Msg("로그인한 사용자의 인증서가 아닙니다.!!", MessageBoxButtons.OK, 1, "")
             GoTo certLoginBiz_return
         End If
 
@@ -388,7 +388,7 @@ certLoginBiz_return:
         ' signature is taken as failure.
         encryptionData = certLib.signData(certData, "SHA1", "")
         If Trim(encryptionData) = "" Then
-            Call Global.pelnodexModCommon.modCommon.Msg("전자서명에 실패했습니다. [ " & certLib.GetErrorContent & " ]", MessageBoxButtons.OK, 1, "")
+            Call Msg("전자서명에 실패했습니다. [ " & certLib.GetErrorContent & " ]", MessageBoxButtons.OK, 1, "")
             GoTo CertificationBiz_return
         End If
 
@@ -401,7 +401,7 @@ CertificationBiz_return:
         Call certLib.SetValidationFlag(1)
         verificationData = certLib.VerifySignData(signedData, "SHA1")
         If Trim(verificationData) = "" Then
-            Call Global.pelnodexModCommon.modCommon.Msg("전자서명에 실패했습니다. [ " & certLib.GetErrorContent & " ]", MessageBoxButtons.OK, 1, "")
+            Call Msg("전자서명에 실패했습니다. [ " & certLib.GetErrorContent & " ]", MessageBoxButtons.OK, 1, "")
             GoTo verificationBiz_return
         End If
 
@@ -417,7 +417,7 @@ verificationBiz_return:
         retVal = axccCert.SetCommonInfoFromVal("203.0.113.70", 4502, "203.0.113.180", 389, "203.0.113.180", 389, "CN=ROOT-RSA-CRL,OU=ROOTCA,O=KISA,C=KR", "no", policies)
         ' Any nonzero return from SetCommonInfoFromVal is a failure.
         If retVal <> 0 Then
-            Call Global.pelnodexModCommon.modCommon.Msg("인증 초기 설정에 실패했습니다.", MessageBoxButtons.OK, 1, "")
+            Call Msg("인증 초기 설정에 실패했습니다.", MessageBoxButtons.OK, 1, "")
             axccCert = Nothing
             initializeBiz = False : GoTo initializeBiz_return
         End If

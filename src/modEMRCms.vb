@@ -56,7 +56,7 @@ Module modEMRCms
             End Using
         Catch ex As Exception
             Dim reason As Exception = If(ex.InnerException, ex)
-            Call Global.pelnodexModCommon.modCommon.Msg("인증서 서버에 연결할 수 없습니다. [ " & serverIP & ":" & serverPort & " " & reason.Message & " ]", MessageBoxButtons.OK, 1, "")
+            Call Msg("인증서 서버에 연결할 수 없습니다. [ " & serverIP & ":" & serverPort & " " & reason.Message & " ]", MessageBoxButtons.OK, 1, "")
             Return Nothing
         End Try
 
@@ -64,9 +64,9 @@ Module modEMRCms
         If reply(0) = "OK" And reply.Length = fieldCount Then Return reply
 
         If reply(0) = "ERR" And reply.Length > 1 Then
-            Call Global.pelnodexModCommon.modCommon.Msg(Mid(line, 5), MessageBoxButtons.OK, 1, "")
+            Call Msg(Mid(line, 5), MessageBoxButtons.OK, 1, "")
         Else
-            Call Global.pelnodexModCommon.modCommon.Msg("인증서 서버의 응답이 올바르지 않습니다. [ " & line & " ]", MessageBoxButtons.OK, 1, "")
+            Call Msg("인증서 서버의 응답이 올바르지 않습니다. [ " & line & " ]", MessageBoxButtons.OK, 1, "")
         End If
         Return Nothing
     End Function
